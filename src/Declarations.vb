@@ -31,7 +31,7 @@ Module Declarations
     Public LogPath As String
     Public LogFile As String
     ''' <summary>
-    ''' Built once, when the module is first used; gError uses it as the message box title and in
+    ''' Built once, when the module is first used; GetError.D uses it as the message box title and in
     ''' every log line.
     ''' </summary>
     Public AppInfo As String = Application.ProductName & " " & Application.ProductVersion

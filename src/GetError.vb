@@ -6,9 +6,9 @@ Imports System.Windows.Forms
 Module GetError
 
     <DebuggerStepThrough>
-    Public Sub gError(exception As Exception, Optional showMsg As Boolean = True, <CallerMemberName> Optional prcName As String = Nothing)
+    Public Sub D(exception As Exception, Optional showMsg As Boolean = True, <CallerMemberName> Optional prcName As String = Nothing)
 
-        ' Frame 0 is gError itself, so this only titles the box shown when logging fails.
+        ' Frame 0 is D itself, so this only titles the box shown when logging fails.
         Dim currentMethod As String = New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name
 
         Try

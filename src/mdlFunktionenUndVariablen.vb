@@ -39,6 +39,7 @@ Module mdlFunktionenUndVariablen
 
 
 #Region "DoubleBuffered"
+    <Runtime.CompilerServices.Extension()>
     Public Sub DoubleBuffered(ByVal aDGV As DataGridView, Optional ByVal setting As Boolean = True)
         Dim dgvType As Type = aDGV.GetType()
         ' DoubleBuffered is not public on Control, so it can only be set through reflection. It
