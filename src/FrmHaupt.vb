@@ -495,6 +495,8 @@ Public Class FrmHaupt
 
     Private Sub FrmHaupt_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
         ' Closing the main form ends the whole application, including forms shown from it.
+        ' Application.Exit raises Closing again (Mono guards no re-entry), so the handler is detached first.
+        RemoveHandler Me.Closing, AddressOf FrmHaupt_Closing
         Application.Exit()
     End Sub
 #End Region
