@@ -30,6 +30,17 @@ Namespace My
         End Sub
 #End Region
 
+        ''' <summary>
+        ''' Mono writes a setting that still holds its default as an empty value, which is read back as ""
+        ''' at the next start; setting each value once before saving writes it as it is.
+        ''' </summary>
+        Public Overrides Sub Save()
+            For Each prop As Global.System.Configuration.SettingsProperty In Me.Properties
+                Me(prop.Name) = Me(prop.Name)
+            Next
+            MyBase.Save()
+        End Sub
+
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
                 If Not addedHandler Then
