@@ -106,9 +106,9 @@ Module Harness
         End With
     End Sub
 
-    ''' <summary>The grid as "number name|stamp" lines.</summary>
-    Public Function Rows() As String()
-        Return Window.Dgv1.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.HeaderCell.Value} {r.Cells(0).Value}|{r.Cells(1).Value}").ToArray()
+    ''' <summary>A grid (by default the main window's) as "number name|stamp" lines.</summary>
+    Public Function Rows(Optional dgv As DataGridView = Nothing) As String()
+        Return If(dgv, Window.Dgv1).Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.HeaderCell.Value} {r.Cells(0).Value}|{r.Cells(1).Value}").ToArray()
     End Function
 
     ' ---- parent side ----

@@ -47,20 +47,19 @@ Public Class RuleTests
         dgv.Columns.Add("stamp", "stamp")
         Qds = New ClsQdas
         Qds.Kfield.K2001.AddRange({"Diameter", "Length", "Width"})
-        Dim grid = Function() dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.HeaderCell.Value} {r.Cells(0).Value}|{r.Cells(1).Value}")
 
         Cfg = Nothing
         Assert.False(FillDgv(dgv, "K2001"))
-        Assert.Equal({"1 Diameter|", "2 Length|", "3 Width|"}, grid())
+        Assert.Equal({"1 Diameter|", "2 Length|", "3 Width|"}, Rows(dgv))
 
         Cfg = New ClsConfig With {.Header = New CfgHeader, .Content = New Dictionary(Of String, String) From {{"Diameter", "11"}, {"Length", "12"}, {"Width", "13"}}}
         Assert.True(FillDgv(dgv, "K2001"))
-        Assert.Equal({"1 Diameter|11", "2 Length|12", "3 Width|13"}, grid())
+        Assert.Equal({"1 Diameter|11", "2 Length|12", "3 Width|13"}, Rows(dgv))
 
         ' Other order: rows whose key differs are flagged, no values are loaded.
         Cfg.Content = New Dictionary(Of String, String) From {{"Length", "12"}, {"Diameter", "11"}, {"Width", "13"}}
         Assert.Equal({"m5"}, BoxesShownBy(Sub() Assert.False(FillDgv(dgv, "K2001"))))
-        Assert.Equal({"1 Diameter|", "2 Length|", "3 Width|"}, grid())
+        Assert.Equal({"1 Diameter|", "2 Length|", "3 Width|"}, Rows(dgv))
         Assert.Equal({Color.OrangeRed, Color.OrangeRed, Color.Empty}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Style.ForeColor))
     End Sub
 End Class
