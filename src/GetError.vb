@@ -50,6 +50,7 @@ Module GetError
             If IO.File.Exists(oINI.FullName) AndAlso (oINI.Length / 1024 ^ 2) > 5 Then
                 oINI.Delete()
                 Thread.Sleep(200)
+                oINI.Refresh() ' FileInfo keeps the old Exists and Length until refreshed
             End If
 
             ' The header is written only to a new or empty file.

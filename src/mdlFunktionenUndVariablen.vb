@@ -415,7 +415,8 @@ Module mdlFunktionenUndVariablen
 
                                             ' Example: the line "K2001/1 Diameter" with the entry
                                             ' "Diameter|Bore" gives oval "Diameter", nval "Bore"
-                                            ' and the written line "K2001/1 Bore".
+                                            ' and the written line "K2001/1 Bore". Only the value
+                                            ' after the first space is replaced, never the key.
                                             Dim oval As String = line.Remove(0, line.IndexOf(" ") + 1) ' old value
                                             Dim nval As String = cont.Item(0).Remove(0, cont.Item(0).IndexOf("|") + 1) ' new value
 
@@ -425,7 +426,7 @@ Module mdlFunktionenUndVariablen
                                                 Case bEq
                                                     newContent.Add(line) 'unchanged line
                                                 Case Else
-                                                    newContent.Add(line.Replace(oval, nval)) 'modified line
+                                                    newContent.Add(line.Substring(0, line.Length - oval.Length) & nval) 'modified line
                                             End Select
 
                                             cont.RemoveAt(0) 'delete entry from content list

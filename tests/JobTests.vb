@@ -68,10 +68,11 @@ Public Class JobTests
     <Fact>
     Public Sub J3_SilentModeRewritesTheQdasFileWithoutAWindow()
         Dim dir As String = NewDataDir()
-        ' An empty stamp number keeps its line.
-        WriteCfg($"{dir}/Part1_A_SN1.ce_cfg", "K2001", $"{dir}/part.prg", "Diameter|11", "Length|", "Width|13")
+        ' Names that also occur in their keys; only the value is replaced, and an empty stamp number keeps its line.
+        File.WriteAllLines($"{dir}/data.dfq", {"K0100 3", "K2001/1 1", "K2002/1 A", "K2001/2 2", "K2002/2 B", "K2001/3 3", "K2002/3 C"})
+        WriteCfg($"{dir}/Part1_A_SN1.ce_cfg", "K2001", $"{dir}/part.prg", "1|S-7", "2|", "3|S-9")
         Launch(dir, Param(dir, "|S|Part1|A|SN1"))
-        Assert.Equal({"K0100 3", "K1001 Part1", "K2001/1 11", "K2002/1 D1", "K2001/2 Length", "K2002/2 L1", "K2001/3 13", "K2002/3 W1"},
+        Assert.Equal({"K0100 3", "K2001/1 S-7", "K2002/1 A", "K2001/2 2", "K2002/2 B", "K2001/3 S-9", "K2002/3 C"},
                      Lines($"{dir}/data.dfq"))
     End Sub
 
@@ -249,10 +250,12 @@ Public Class JobTests
         Assert.Equal("/// Debug for CeCreator ///", logged(0))
         Assert.Equal(2, logged.Count(Function(l) l.Contains($"; {AppInfo}; broken")))
 
-        ' Past 5 MiB the file starts again.
+        ' Past 5 MiB the file starts again, with its header.
         File.WriteAllText(errorFile, New String("x"c, 6 * 1024 * 1024))
         GetError.D(thrown, False)
-        Assert.Contains("; broken", Lines(errorFile).Single())
+        logged = Lines(errorFile)
+        Assert.Equal("/// Debug for CeCreator ///", logged(0))
+        Assert.Contains("; broken", logged.Skip(1).Single())
 
         WriteLog("key changed")
         Assert.Matches("^\d\d\.\d\d\.\d{4}\t\d\d:\d\d:\d\d\tkey changed$", Lines(Path.Combine(LogPath, "CeCreator.log")).Single())
