@@ -16,7 +16,7 @@ Module Harness
 
     <STAThread>
     Public Sub Main(args As String())
-        Dim answerer As Timer = StartAnswering()
+        StartAnswering()
         AddHandler Application.Idle, AddressOf RunStep
         CeCreator.My.MyApplication.Main(args)
     End Sub
