@@ -406,18 +406,18 @@ Module mdlFunktionenUndVariablen
 
                             Case Else
 
-                                ' A non-empty line shorter than five characters throws here. The
-                                ' handler then exits the application, and the data file stays as
-                                ' it was because it is only written after the loop.
-                                Select Case line.Substring(0, 5)
+                                ' Left gives a line shorter than five characters whole, so such a
+                                ' line never matches the stamp and stays unchanged.
+                                Select Case Left(line, 5)
                                     Case Stempel
                                         If cont.Count > 0 Then
 
                                             ' Example: the line "K2001/1 Diameter" with the entry
-                                            ' "Diameter|Bore" gives oval "Diameter", nval "Bore"
+                                            ' "Diameter|Bore" gives okey "K2001/1", nval "Bore"
                                             ' and the written line "K2001/1 Bore". Only the value
-                                            ' after the first space is replaced, never the key.
-                                            Dim oval As String = line.Remove(0, line.IndexOf(" ") + 1) ' old value
+                                            ' after the first space is replaced, never the key. A
+                                            ' line without a space, such as "K2001/1", keeps its key.
+                                            Dim okey As String = line.Split(" "c)(0) ' key before the first space
                                             Dim nval As String = cont.Item(0).Remove(0, cont.Item(0).IndexOf("|") + 1) ' new value
 
                                             ' An empty grid value keeps the original line, so a
@@ -426,7 +426,7 @@ Module mdlFunktionenUndVariablen
                                                 Case bEq
                                                     newContent.Add(line) 'unchanged line
                                                 Case Else
-                                                    newContent.Add(line.Substring(0, line.Length - oval.Length) & nval) 'modified line
+                                                    newContent.Add(okey & " " & nval) 'modified line
                                             End Select
 
                                             cont.RemoveAt(0) 'delete entry from content list

@@ -68,9 +68,10 @@ Public Class JobTests
     <Fact>
     Public Sub J3_SilentModeRewritesTheQdasFileWithoutAWindow()
         Dim dir As String = NewDataDir()
-        ' Names that also occur in their keys; only the value is replaced, and an empty stamp number keeps its line.
-        File.WriteAllLines($"{dir}/data.dfq", {"K0100 3", "K2001/1 1", "K2002/1 A", "K2001/2 2", "K2002/2 B", "K2001/3 3", "K2002/3 C"})
-        WriteCfg($"{dir}/Part1_A_SN1.ce_cfg", "K2001", $"{dir}/part.prg", "1|S-7", "2|", "3|S-9")
+        ' Names that also occur in their keys and a line without a value; only the value is replaced, and an empty
+        ' stamp number keeps its line.
+        File.WriteAllLines($"{dir}/data.dfq", {"K0100 3", "K2001/1 1", "K2002/1 A", "K2001/2 2", "K2002/2 B", "K2001/3", "K2002/3 C"})
+        WriteCfg($"{dir}/Part1_A_SN1.ce_cfg", "K2001", $"{dir}/part.prg", "1|S-7", "2|", "K2001/3|S-9")
         Launch(dir, Param(dir, "|S|Part1|A|SN1"))
         Assert.Equal({"K0100 3", "K2001/1 S-7", "K2002/1 A", "K2001/2 2", "K2002/2 B", "K2001/3 S-9", "K2002/3 C"},
                      Lines($"{dir}/data.dfq"))
