@@ -191,9 +191,8 @@ Public Class FrmHaupt
                     'Pfad aus Konstante:
                     LogPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments), "Hexagon", "PCDQDAS", "LogFiles")
                 End If
-                ' PCDQDAS\LogFiles is appended to LogPath, whether the path was passed in or taken
-                ' from the default above.
-                LogFile = Path.Combine(LogPath, "PCDQDAS", "LogFiles", "CeCreator.log")
+                ' The log file lies in LogPath itself, as WriteLog and GetError keep it.
+                LogFile = Path.Combine(LogPath, "CeCreator.log")
 
                 'Wenn Argumente (Kem-Konfiguration) dann baue korrekten Config-Path:
                 If sArg.Length > 5 Then
@@ -388,10 +387,14 @@ Public Class FrmHaupt
             Dim this As DataGridViewCell = Dgv1.Rows(e.RowIndex).Cells(e.ColumnIndex)
             ' An empty entry is never checked, so clearing a cell is always accepted.
             If Not String.IsNullOrEmpty(this.FormattedValue) Then
-                If HasDuplicates() Then
-                    'isduplicate:
-                    this.Value = ""
-                End If
+                ' Checked once the grid has left the cell, because HasDuplicates moves the current
+                ' cell, which the grid refuses while it is still changing it.
+                BeginInvoke(New MethodInvoker(Sub()
+                                                  If HasDuplicates() Then
+                                                      'isduplicate:
+                                                      this.Value = ""
+                                                  End If
+                                              End Sub))
             End If
         Catch ex As Exception
             GetError.D(ex, True, NameOf(Dgv1_CellEndEdit))

@@ -96,14 +96,15 @@ Module Harness
         target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Types a stamp number into a row as a user does: edit, then leave the cell.</summary>
+    ''' <summary>Types a stamp number into a row as a user does: edit, then leave the cell for another row.</summary>
     Public Sub Edit(row As Integer, text As String)
         With Window.Dgv1
             .CurrentCell = .Rows(row).Cells(1)
             .BeginEdit(True)
             .EditingControl.Text = text
-            .EndEdit()
+            .CurrentCell = .Rows((row + 1) Mod .RowCount).Cells(1)
         End With
+        Application.DoEvents()
     End Sub
 
     ''' <summary>A grid (by default the main window's) as "number name|stamp" lines.</summary>
