@@ -27,7 +27,7 @@ Public Class Verzeichnisse
     ''' </summary>
     Private Sub butCancel_Click(sender As Object, e As EventArgs) Handles butCancel.Click
         Me.Close()
-        frmHaupt.Show()
+        FrmHaupt.Show()
     End Sub
 
 End Class

@@ -144,7 +144,7 @@ Module mdlFunktionenUndVariablen
             End If
 
         Catch ex As Exception
-            GetError.d(ex, True, "ReadConfigFile")
+            GetError.D(ex, True, "ReadConfigFile")
         End Try
 
         Return False
@@ -180,7 +180,7 @@ Module mdlFunktionenUndVariablen
             End If
 
         Catch ex As Exception
-            GetError.d(ex, True, "ReadQdasFile")
+            GetError.D(ex, True, "ReadQdasFile")
         End Try
 
         Return False
@@ -300,7 +300,7 @@ Module mdlFunktionenUndVariablen
             End Select
 
         Catch ex As Exception
-            GetError.d(ex, True, "FillDgv")
+            GetError.D(ex, True, "FillDgv")
         End Try
 
         Return False
@@ -361,7 +361,7 @@ Module mdlFunktionenUndVariablen
             End
 
         Catch ex As Exception
-            GetError.d(ex, True, "WriteConfig")
+            GetError.D(ex, True, "WriteConfig")
             Application.Exit()
         End Try
 
@@ -449,7 +449,7 @@ Module mdlFunktionenUndVariablen
             End If
 
         Catch ex As Exception
-            GetError.d(ex, True, "OverwriteQdas")
+            GetError.D(ex, True, "OverwriteQdas")
             Application.Exit()
         End Try
 
@@ -564,7 +564,7 @@ Module mdlFunktionenUndVariablen
 
             'on error
         Catch ex As Exception
-            GetError.d(ex, True, "ReadImport")
+            GetError.D(ex, True, "ReadImport")
         End Try
 
         Return False
@@ -755,7 +755,7 @@ Module mdlFunktionenUndVariablen
             Return True
 
         Catch ex As Exception
-            GetError.d(ex, True, "RecolorThemes")
+            GetError.D(ex, True, "RecolorThemes")
         End Try
 
         Return False
@@ -807,7 +807,7 @@ Module mdlFunktionenUndVariablen
             Return True
 
         Catch ex As Exception
-            GetError.d(ex, True, "DgvFormat")
+            GetError.D(ex, True, "DgvFormat")
         End Try
 
         Return False

@@ -51,7 +51,7 @@ Public Class FrmConfigPath
 
 
         Catch ex As Exception
-            d(ex, True, "FrmFolders_Load")
+            D(ex, True, "FrmFolders_Load")
         End Try
 
     End Sub
@@ -85,7 +85,7 @@ Public Class FrmConfigPath
             End Using
 
         Catch ex As Exception
-            d(ex, True, "BtConfigPath_Click")
+            D(ex, True, "BtConfigPath_Click")
         End Try
 
     End Sub
@@ -142,7 +142,7 @@ Public Class FrmConfigPath
             Me.Close()
 
         Catch ex As Exception
-            d(ex, True, "SaveMySettings")
+            D(ex, True, "SaveMySettings")
         End Try
 
     End Sub
