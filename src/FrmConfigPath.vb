@@ -14,7 +14,7 @@ Public Class FrmConfigPath
 
 #Region "Form Events"
 
-    Private Sub FrmFolders_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub FrmConfigPath_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
 
         ' Without the language file, the designer texts stay in place.
@@ -51,7 +51,7 @@ Public Class FrmConfigPath
 
 
         Catch ex As Exception
-            D(ex, True, "FrmFolders_Load")
+            D(ex, True, "FrmConfigPath_Load")
         End Try
 
     End Sub
@@ -154,7 +154,7 @@ Public Class FrmConfigPath
         Me.Close()
     End Sub
 
-    Private Sub FrmFolders_Closed(sender As Object, e As EventArgs) Handles Me.Closed
+    Private Sub FrmConfigPath_Closed(sender As Object, e As EventArgs) Handles Me.Closed
         ' Both OK and Cancel end here, so the main window is shown again either way.
         FrmHaupt.Show()
     End Sub

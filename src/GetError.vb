@@ -18,7 +18,7 @@ Module GetError
 
             ' In a custom format "/" becomes the culture's date separator, so de-DE writes dots,
             ' still month first.
-            Dim actTime2 As String = Date.Now.ToString("MM/dd/yyyy HH:mm:ss", New CultureInfo("de-DE"))
+            Dim actTime As String = Date.Now.ToString("MM/dd/yyyy HH:mm:ss", New CultureInfo("de-DE"))
 
             Dim _recentStackTrace As String = exception.StackTrace.ToString
             Dim currentErrorString As String
@@ -43,26 +43,26 @@ Module GetError
 
             'Add error to file 
             '-----------------
-            Dim oINI As New IO.FileInfo(IO.Path.Combine(LogPath, $"Error_{Application.ProductName}.txt"))
+            Dim errorLog As New IO.FileInfo(IO.Path.Combine(LogPath, $"Error_{Application.ProductName}.txt"))
 
             ' Length / 1024^2 is the size in MiB. For example, 5,500,000 bytes is about 5.25, so
             ' the log is deleted and started again.
-            If IO.File.Exists(oINI.FullName) AndAlso (oINI.Length / 1024 ^ 2) > 5 Then
-                oINI.Delete()
+            If IO.File.Exists(errorLog.FullName) AndAlso (errorLog.Length / 1024 ^ 2) > 5 Then
+                errorLog.Delete()
                 Thread.Sleep(200)
-                oINI.Refresh() ' FileInfo keeps the old Exists and Length until refreshed
+                errorLog.Refresh() ' FileInfo keeps the old Exists and Length until refreshed
             End If
 
             ' The header is written only to a new or empty file.
-            If Not oINI.Exists OrElse oINI.Length <= 0 Then
-                Using sw As New IO.StreamWriter(oINI.FullName)
+            If Not errorLog.Exists OrElse errorLog.Length <= 0 Then
+                Using sw As New IO.StreamWriter(errorLog.FullName)
                     sw.Write($"/// Debug for {Application.ProductName} ///" & Environment.NewLine)
                 End Using
             End If
 
             ' Append mode, so earlier entries are kept.
-            Using sw As New IO.StreamWriter(oINI.FullName, True)
-                sw.WriteLine($"{actTime2}; {AppInfo}; {currentErrorString}")
+            Using sw As New IO.StreamWriter(errorLog.FullName, True)
+                sw.WriteLine($"{actTime}; {AppInfo}; {currentErrorString}")
             End Using
 
         Catch ex As Exception
