@@ -8,7 +8,7 @@ Public Class FrmConfigPath
 
     Private Sub Me_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
 
-        Dim retcode As Boolean = RecolorThemes(Me, My.Settings.ThemeLight)
+        RecolorThemes(Me, My.Settings.ThemeLight)
 
     End Sub
 
@@ -96,8 +96,6 @@ Public Class FrmConfigPath
 
     Private Sub SaveMySettings()
 
-        Dim bFileExists As Boolean = True
-
         Try
             With My.Settings
 
@@ -129,9 +127,7 @@ Public Class FrmConfigPath
                 If fe = False Then
                     FrmHaupt.StatusConfig.Text = LangStrWindow(6) + "   " + ConfigFile
                 Else
-                    If fe = bFileExists Then
-                        FrmHaupt.StatusConfig.Text = LangStrWindow(5) + "   " + ConfigFile
-                    End If
+                    FrmHaupt.StatusConfig.Text = LangStrWindow(5) + "   " + ConfigFile
                 End If
 
                 ' If any step above throws, Save and Close are skipped and the dialog stays open.

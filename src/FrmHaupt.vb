@@ -42,11 +42,9 @@ Public Class FrmHaupt
             ToolTipFirst.SetToolTip(TogButTheme, LangStrToolTi(8))
 
             'Positionierung Elemente
-            Dim intReposit As Integer
             ' The label is AutoSize, so its width follows its text. The combo box is placed 10 px
             ' to the right of it. With the designer values this gives 9 + 86 + 10 = 105.
-            intReposit = lblStempelKey.Left + lblStempelKey.Width + 10
-            cbxStempelKey.Left = intReposit
+            cbxStempelKey.Left = lblStempelKey.Left + lblStempelKey.Width + 10
 
             'Entry-Exit-Funktionen für alle Menüs
             For Each mnu As ToolStripMenuItem In MenuStrip1.Items
@@ -67,8 +65,7 @@ Public Class FrmHaupt
             'Theme from Settings
             TogButTheme.Checked = My.Settings.ThemeLight
             '-- Evaluierung Theme
-            Dim blnRecolorTheme As Boolean
-            blnRecolorTheme = RecolorThemes(Me, My.Settings.ThemeLight)
+            RecolorThemes(Me, My.Settings.ThemeLight)
 
             'DGV - DoubleBuffer SEHR WICHTIG!!!!!!
             Dgv1.DoubleBuffered(True)
@@ -78,10 +75,8 @@ Public Class FrmHaupt
 
             'Config einlesen, wenn Key nicht leer....
             Const blnParameterKey As Boolean = True
-            Dim blnParameterKeyEvaluate As Boolean
-            blnParameterKeyEvaluate = ReadConfigFile(ConfigFile, False)
             ' Case blnParameterKey matches when ReadConfigFile returned True.
-            Select Case blnParameterKeyEvaluate
+            Select Case ReadConfigFile(ConfigFile, False)
                 Case blnParameterKey
                     'key ist vorhanden
                     Stempel = Cfg.Header.Stamp
@@ -295,11 +290,10 @@ Public Class FrmHaupt
     ''' </summary>
     Private Sub Stempel_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxStempelKey.SelectedIndexChanged
         Try
-            Dim txtTxtStemp As ComboBox = cbxStempelKey
-            Stempel = txtTxtStemp.Text
+            Stempel = cbxStempelKey.Text
             Const blnUseKeyforConfig As Boolean = True
-            Dim blnConfigLoaded As Boolean = ReadConfigFile(ConfigFile, blnUseKeyforConfig)
-            Dim blnDgvKeyFilled As Boolean = FillDgv(Dgv1, Stempel)
+            ReadConfigFile(ConfigFile, blnUseKeyforConfig)
+            FillDgv(Dgv1, Stempel)
 
             Me.Text = $"{My.Application.Info.ProductName} Version {My.Application.Info.Version.ToString()} --- {LangStrWindow(0)} {Stempel}"
             WriteLog($"{LangStrWindow(0)} {Stempel}")
@@ -344,7 +338,7 @@ Public Class FrmHaupt
                             AddHandler cbxStempelKey.SelectedIndexChanged, AddressOf Stempel_SelectedIndexChanged
                             StatusSImport.Visible = True
                             StatusImport.Text = $"{LangStrWindow(4)}:   {ImportFile}"
-                            Dim blnFillDgv As Boolean = FillDgv(Dgv1, Stempel)
+                            FillDgv(Dgv1, Stempel)
                         End If
                     End If
                 End If
@@ -454,7 +448,7 @@ Public Class FrmHaupt
                 ' second recolouring. FrmHaupt_Load recolours on its own.
                 If .Checked <> My.Settings.ThemeLight Then
                     My.Settings.ThemeLight = .Checked
-                    Dim blnRecolorTheme As Boolean = RecolorThemes(Me, .Checked)
+                    RecolorThemes(Me, .Checked)
                 End If
             End With
         Catch ex As Exception
@@ -470,8 +464,7 @@ Public Class FrmHaupt
             If Dgv1.RowCount > 0 Then
                 'Wenn DGV OK->Write:
                 'sonst message und return():
-                Dim blkeyExists As Boolean = KeyExists()
-                Select Case blkeyExists
+                Select Case KeyExists()
                     Case False
                         MessageBox.Show(LangStrMsgBox(3), AppInfo, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Case True

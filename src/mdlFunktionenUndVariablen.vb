@@ -72,8 +72,6 @@ Module mdlFunktionenUndVariablen
 
 #Region "ReadConfigFile"
     Public Function ReadConfigFile(ByVal sFile As String, Optional ByVal keyChanged As Boolean = False) As Boolean
-        Dim sModule As String = String.Format("{0} - {1}", AppInfo, "ReadConfigFile")
-
         Try
 
             If File.Exists(sFile) Then
@@ -154,8 +152,6 @@ Module mdlFunktionenUndVariablen
 
 #Region "ReadQdasFile"
     Public Function ReadQdasFile(ByVal stamp As String) As Boolean
-        Dim sModule As String = String.Format("{0} - {1}", AppInfo, "ReadQdasFile")
-
         Try
             ' stamp only has to be non-empty. Both key lists are always extracted whatever its
             ' value.
@@ -190,10 +186,6 @@ Module mdlFunktionenUndVariablen
 
 #Region "FillDgv"
     Public Function FillDgv(ByVal dgv As DataGridView, ByVal stamp As String) As Boolean
-        Dim sModule As String = String.Format("{0} - {1}", AppInfo, "FillDgv")
-
-        Const bEq As Boolean = True
-
         Try
 
             ' An unknown stamp matches no case and returns False without touching the grid.
@@ -310,8 +302,6 @@ Module mdlFunktionenUndVariablen
 
 #Region "WriteConfig"
     Public Sub WriteConfig(ByVal dgv As DataGridView)
-        Dim sModule As String = String.Format("{0} - {1}", AppInfo, "WriteConfig")
-
         Const bEq As Boolean = True
 
         Try
@@ -376,8 +366,6 @@ Module mdlFunktionenUndVariablen
     ''' the key list in with the same prefix test. The caller's list is empty afterwards.
     ''' </summary>
     Private Sub OverwriteQdas(ByVal cont As List(Of String))
-        Dim sModule As String = String.Format("{0} - {1}", AppInfo, "OverwriteQdas")
-
         Const bEq As Boolean = True
 
         Try
@@ -463,10 +451,7 @@ Module mdlFunktionenUndVariablen
     ''' </summary>
     ''' <remarks></remarks>
     Public Function ReadImport(ByVal sFile As String, Optional ByVal ShowMsg As Boolean = True) As Boolean
-        Dim sModule As String = String.Format("{0} - {1}", AppInfo, "ReadImport")
-
         Try
-            Dim stp As String = "" 'stamp key
             Dim fln As String = "" 'file line text
             Dim importCfg As New Dictionary(Of String, String) 'char value dictionary
 
@@ -594,8 +579,6 @@ Module mdlFunktionenUndVariablen
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function RecolorThemes(ByVal frm As Form, ByVal themeLight As Boolean) As Boolean
-        Dim sModule As String = String.Format("{0} - {1}", AppInfo, "RecolorThemes")
-
         Const bEq As Boolean = True
 
         Try
