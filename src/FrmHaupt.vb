@@ -141,7 +141,7 @@ Public Class FrmHaupt
         Try
             ' Command() is the raw argument string after the program name. A leading "|" is
             ' dropped, so "|a|b|S" splits into three fields.
-            Argumente = Command().ToString()
+            Argumente = Command()
             If Argumente.Trim() <> "" Then
                 If Argumente.StartsWith("|") Then Argumente = Argumente.Remove(0, Argumente.IndexOf("|") + 1)
 

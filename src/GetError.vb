@@ -20,7 +20,7 @@ Module GetError
             ' still month first.
             Dim actTime As String = Date.Now.ToString("MM/dd/yyyy HH:mm:ss", New CultureInfo("de-DE"))
 
-            Dim _recentStackTrace As String = exception.StackTrace.ToString
+            Dim _recentStackTrace As String = exception.StackTrace
             Dim currentErrorString As String
 
             'Find error location

@@ -60,13 +60,13 @@ Module MdlLanguage
                                             ' Takes the second tab-separated field. A line without
                                             ' a tab throws, which ends the load and skips
                                             ' LoadTranslate.
-                                            LangStrWindow.Add(LineIn.Split(Chr(9))(1))
+                                            LangStrWindow.Add(LineIn.Split(vbTab)(1))
                                         Case "[Folder]"
-                                            LangStrFolder.Add(LineIn.Split(Chr(9))(1))
+                                            LangStrFolder.Add(LineIn.Split(vbTab)(1))
                                         Case "[MsgBox]"
-                                            LangStrMsgBox.Add(LineIn.Split(Chr(9))(1))
+                                            LangStrMsgBox.Add(LineIn.Split(vbTab)(1))
                                         Case "[ToolTip]"
-                                            LangStrToolTi.Add(LineIn.Split(Chr(9))(1))
+                                            LangStrToolTi.Add(LineIn.Split(vbTab)(1))
                                     End Select
                             End Select
                         Loop

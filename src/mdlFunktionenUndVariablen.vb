@@ -27,7 +27,7 @@ Module mdlFunktionenUndVariablen
 
             ' The file is opened in append mode and closed again for every entry.
             Using f As New StreamWriter(LogFile, True, Encoding.UTF8)
-                f.WriteLine(Format(Today, "dd.MM.yyyy").ToString & vbTab & Format(TimeOfDay, "HH:mm:ss").ToString & vbTab & sLine)
+                f.WriteLine(Format(Today, "dd.MM.yyyy") & vbTab & Format(TimeOfDay, "HH:mm:ss") & vbTab & sLine)
             End Using
 
         Catch ex As Exception
@@ -319,7 +319,7 @@ Module mdlFunktionenUndVariablen
 
                 ' Each grid row gives one "key|value" line, e.g. "Diameter" and "Bore" give
                 ' "Diameter|Bore". ReadConfigFile and ReadImport split on the first "|".
-                Dim cfgContent As List(Of String) = (From row As DataGridViewRow In dgv.Rows.Cast(Of Object) Select DirectCast(CType(row, DataGridViewRow).Cells(0).FormattedValue, String) & "|" & DirectCast(CType(row, DataGridViewRow).Cells(1).FormattedValue, String)).ToList
+                Dim cfgContent As List(Of String) = (From row As DataGridViewRow In dgv.Rows Select DirectCast(row.Cells(0).FormattedValue, String) & "|" & DirectCast(row.Cells(1).FormattedValue, String)).ToList
 
                 Dim cfgCombined As New List(Of String)
                 cfgCombined.AddRange(cfgHeader)
@@ -611,8 +611,7 @@ Module mdlFunktionenUndVariablen
                                 cb.FlatStyle = FlatStyle.Standard
 
                             Case TypeOf ctrlX Is CustomToggleButton
-                                Dim tb As CustomToggleButton = CType(ctrlX, CustomToggleButton)
-                                tb.BackColor = Color.White
+                                ctrlX.BackColor = Color.White
 
                             Case TypeOf ctrlX Is StatusStrip
                                 Dim ss As StatusStrip = CType(ctrlX, StatusStrip)
@@ -683,8 +682,7 @@ Module mdlFunktionenUndVariablen
                                 cb.BackColor = Color.FromArgb(63, 83, 90)
 
                             Case TypeOf ctrlX Is CustomToggleButton
-                                Dim tb As CustomToggleButton = CType(ctrlX, CustomToggleButton)
-                                tb.BackColor = Color.FromArgb(44, 109, 124) 'same as button back color
+                                ctrlX.BackColor = Color.FromArgb(44, 109, 124) 'same as button back color
 
                             Case TypeOf ctrlX Is StatusStrip
                                 Dim ss As StatusStrip = CType(ctrlX, StatusStrip)
