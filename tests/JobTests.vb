@@ -1,8 +1,8 @@
 Imports CeCreator
 
 ''' <summary>
-''' One test a job of JOBS.md, each through CeCreator as it starts itself (see Harness); the Sub after a
-''' test is its step, run in the child on the main window.
+''' One test for each task of the program, each through CeCreator as it starts itself (see Harness); the
+''' Sub after a test is its step, run in the child on the main window.
 ''' </summary>
 Public Class JobTests
 
@@ -15,11 +15,11 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub J1_LaunchListsTheNamesOfTheQdasFile()
+    Public Sub LaunchListsTheNamesOfTheQdasFile()
         Dim dir As String = NewDataDir()
-        Launch(dir, Param(dir, $"||Part:1|A|SN1|{dir}/log|GER"), "JobTests.J1")
+        Launch(dir, Param(dir, $"||Part:1|A|SN1|{dir}/log|GER"), "JobTests.ListNames")
     End Sub
-    Public Shared Sub J1()
+    Public Shared Sub ListNames()
         Assert.Equal(Application.ProductName & " " & Application.ProductVersion, Window.Text)
         Assert.Equal({"1 Diameter|", "2 Length|", "3 Width|"}, Rows())
         ' The config is named after part, revision and serial, cleaned of file-name characters.
@@ -27,9 +27,9 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J2_OkWritesTheConfigAndTheStampNumbers()
+    Public Sub OkWritesTheConfigAndTheStampNumbers()
         Dim dir As String = NewDataDir()
-        Dim output As String = Launch(dir, Param(dir, "||Part1|A|SN1"), "JobTests.J2")
+        Dim output As String = Launch(dir, Param(dir, "||Part1|A|SN1"), "JobTests.EnterStampNumbers")
         Assert.Contains("MsgBox: No stamp number was entered.", output)
         Assert.Contains("MsgBox: This stamp number is already in use.", output)
         Assert.Equal({"/// K-FIELD: K2002", $"/// MR-FILE: {dir}/part.prg", "/// MR-NAME: Part1", "/// MR-REVN: A", "/// MR-SERN: SN1", "D1|11", "L1|12", "W1|13"},
@@ -38,7 +38,7 @@ Public Class JobTests
                      Lines($"{dir}/data.dfq"))
         Assert.Contains("<value>K2002</value>", File.ReadAllText(Directory.GetFiles(dir, "user.config", SearchOption.AllDirectories).Single()))
     End Sub
-    Public Shared Sub J2()
+    Public Shared Sub EnterStampNumbers()
         Window.cbxStempelKey.SelectedItem = "K2002"
         Window.butOK.PerformClick()
         Edit(0, "11")
@@ -51,12 +51,12 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J3_RelaunchShowsTheStoredStampNumbersLocked()
+    Public Sub RelaunchShowsTheStoredStampNumbersLocked()
         Dim dir As String = NewDataDir()
         WriteCfg($"{dir}/Part1_A_SN1.ce_cfg", "K2001", $"{dir}/part.prg", "Diameter|11", "Length|12", "Width|13")
-        Launch(dir, Param(dir, "||Part1|A|SN1"), "JobTests.J3")
+        Launch(dir, Param(dir, "||Part1|A|SN1"), "JobTests.CheckLocked")
     End Sub
-    Public Shared Sub J3()
+    Public Shared Sub CheckLocked()
         Assert.Equal({"1 Diameter|11", "2 Length|12", "3 Width|13"}, Rows())
         Assert.True(Window.Dgv1.Columns(1).ReadOnly)
         Assert.False(Window.cbxStempelKey.Enabled)
@@ -66,7 +66,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J3_SilentModeRewritesTheQdasFileWithoutAWindow()
+    Public Sub SilentModeRewritesTheQdasFileWithoutAWindow()
         Dim dir As String = NewDataDir()
         ' Names that also occur in their keys and a line without a value; only the value is replaced, and an empty
         ' stamp number keeps its line.
@@ -78,14 +78,14 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J4_SwitchingTheKeyRefillsTheGrid()
+    Public Sub SwitchingTheKeyRefillsTheGrid()
         Dim dir As String = NewDataDir()
         WriteCfg($"{dir}/Part1_A_SN1.ce_cfg", "K2001", "other.prg", "Diameter|11", "Length|12", "Width|13")
-        Dim output As String = Launch(dir, Param(dir, $"||Part1|A|SN1|{dir}/log"), "JobTests.J4")
+        Dim output As String = Launch(dir, Param(dir, $"||Part1|A|SN1|{dir}/log"), "JobTests.SwitchKey")
         Assert.Contains("MsgBox: The stamp key of the configuration differs from the selected key.", output)
         Assert.EndsWith(vbTab & "Stamp K-field K2002", Lines($"{dir}/log/CeCreator.log").Last())
     End Sub
-    Public Shared Sub J4()
+    Public Shared Sub SwitchKey()
         Assert.Equal({"1 Diameter|11", "2 Length|12", "3 Width|13"}, Rows())
         Window.cbxStempelKey.SelectedItem = "K2002"
         Assert.Equal({"1 D1|", "2 L1|", "3 W1|"}, Rows())
@@ -93,12 +93,12 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J5_ImportFillsTheGridFromAConfigFile()
+    Public Sub ImportFillsTheGridFromAConfigFile()
         Dim dir As String = NewDataDir()
         WriteCfg($"{dir}/import.ce_cfg", "K2001", "other.prg", "Diameter|21", "Length|22", "Width|23")
-        Launch(dir, Param(dir, "||Part1|A|SN1"), "JobTests.J5", $"{dir}/import.ce_cfg")
+        Launch(dir, Param(dir, "||Part1|A|SN1"), "JobTests.ImportConfig", $"{dir}/import.ce_cfg")
     End Sub
-    Public Shared Sub J5()
+    Public Shared Sub ImportConfig()
         Window.MnuConfigFile.PerformClick()
         Assert.Equal({"1 Diameter|21", "2 Length|22", "3 Width|23"}, Rows())
         Assert.True(Window.StatusSImport.Visible)
@@ -106,12 +106,12 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_FolderDialogMovesTheConfigPath()
+    Public Sub FolderDialogMovesTheConfigPath()
         Dim dir As String = NewDataDir()
         Directory.CreateDirectory($"{dir}/custom")
-        Launch(dir, Param(dir, "||Part1|A|SN1"), "JobTests.J6", $"{dir}/custom")
+        Launch(dir, Param(dir, "||Part1|A|SN1"), "JobTests.ChooseFolder", $"{dir}/custom")
     End Sub
-    Public Shared Sub J6()
+    Public Shared Sub ChooseFolder()
         Window.MnuConfigPath.PerformClick()
         Dim dlg As FrmConfigPath = CeCreator.My.MyProject.Forms.FrmConfigPath
         Assert.False(Window.Visible)
@@ -140,12 +140,12 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J7_ThemeSwitchRecoloursAndIsKept()
+    Public Sub ThemeSwitchRecoloursAndIsKept()
         Dim dir As String = NewDataDir()
-        Launch(dir, Param(dir), "JobTests.J7")
-        Launch(dir, Param(dir), "JobTests.J7Next")
+        Launch(dir, Param(dir), "JobTests.SwitchTheme")
+        Launch(dir, Param(dir), "JobTests.ThemeKept")
     End Sub
-    Public Shared Sub J7()
+    Public Shared Sub SwitchTheme()
         With Window.MnuFHauptFile
             Raise(Window.MnuFHauptFile, "OnMouseEnter")
             Assert.Equal(Color.FromArgb(29, 56, 63), .ForeColor)
@@ -163,25 +163,25 @@ Public Class JobTests
             End Using
         End With
     End Sub
-    Public Shared Sub J7Next()
+    Public Shared Sub ThemeKept()
         Assert.True(Window.TogButTheme.Checked)
         Assert.Equal(Color.White, Window.BackColor)
     End Sub
 
     <Fact>
-    Public Sub J8_TextsComeFromTheLanguageFile()
+    Public Sub TextsComeFromTheLanguageFile()
         Dim dir As String = NewDataDir()
         Assert.Contains("Datei|Beenden|Ordner|Konfig|Q-DAS K-Feld|Stempel Nummer|Stempel Key|Ok|Abbrechen|" &
                         "Ordner für die Konfigurationsdatei wählen|Konfigurationsdatei importieren|K-Feld für die Stempelnummern wählen|Beenden ohne zu speichern|Helles / dunkles Design|" &
                         $"Konfiguration fehlt:   {dir}/P_A_S.ce_cfg",
-                        Launch(dir, Param(dir, $"||P|A|S|{dir}/log|German"), "JobTests.J8"))
+                        Launch(dir, Param(dir, $"||P|A|S|{dir}/log|German"), "JobTests.PrintTexts"))
         ' Any other language is English; with fewer than six fields the config is named after the Q-DAS file.
         Assert.Contains("File|Exit|Folder|Config|Q-DAS K-field|Stamp number|Stamp key|Ok|Cancel|" &
                         "Choose the folder for the configuration file|Import a configuration file|Choose the K-field for the stamp numbers|Exit without saving|Light / dark theme|" &
                         $"Configuration missing:   {dir}/data.ce_cfg",
-                        Launch(dir, Param(dir), "JobTests.J8"))
+                        Launch(dir, Param(dir), "JobTests.PrintTexts"))
     End Sub
-    Public Shared Sub J8()
+    Public Shared Sub PrintTexts()
         With Window()
             Console.WriteLine(String.Join("|", .MnuFHauptFile.Text, .MnuExit.Text, .MnuConfigPath.Text, .MnuConfigFile.Text,
                                           .Dgv1.Columns(0).HeaderText, .Dgv1.Columns(1).HeaderText, .lblStempelKey.Text, .butOK.Text, .butCancel.Text,
@@ -191,12 +191,12 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J9_WithoutParametersOkKeepsTheKey()
+    Public Sub WithoutParametersOkKeepsTheKey()
         Dim dir As String = NewDataDir()
-        Launch(dir, Nothing, "JobTests.J9")
-        Launch(dir, Nothing, "JobTests.J9Next")
+        Launch(dir, Nothing, "JobTests.OkWithoutRows")
+        Launch(dir, Nothing, "JobTests.KeyKept")
     End Sub
-    Public Shared Sub J9()
+    Public Shared Sub OkWithoutRows()
         Dim w As FrmHaupt = Window()
         Assert.Equal(0, w.Dgv1.RowCount)
         Assert.False(w.MnuConfigFile.Enabled)
@@ -205,38 +205,38 @@ Public Class JobTests
         w.butOK.PerformClick()
         Assert.True(w.IsDisposed)
     End Sub
-    Public Shared Sub J9Next()
+    Public Shared Sub KeyKept()
         Assert.Equal("K2002", Window.cbxStempelKey.Text)
     End Sub
 
     <Fact>
-    Public Sub J10_LeavingWritesNothing()
-        For Each way As String In {"J10Cancel", "J10Exit", "J10Close"}
+    Public Sub LeavingWritesNothing()
+        For Each way As String In {"LeaveByCancel", "LeaveByExit", "LeaveByClose"}
             Dim dir As String = NewDataDir()
             Launch(dir, Param(dir, "||Part1|A|SN1"), "JobTests." & way)
             Assert.Equal(Qdas, Lines($"{dir}/data.dfq"))
             Assert.Empty(Directory.GetFiles(dir, "*.ce_cfg"))
         Next
     End Sub
-    Public Shared Sub J10Cancel()
+    Public Shared Sub LeaveByCancel()
         Dim w As FrmHaupt = Window()
         Edit(0, "11")
         w.butCancel.PerformClick()
         Assert.True(w.IsDisposed)
     End Sub
-    Public Shared Sub J10Exit()
+    Public Shared Sub LeaveByExit()
         Dim w As FrmHaupt = Window()
         w.MnuExit.PerformClick()
         Assert.True(w.IsDisposed)
     End Sub
-    Public Shared Sub J10Close()
+    Public Shared Sub LeaveByClose()
         Dim w As FrmHaupt = Window()
         w.Close()
         Assert.True(w.IsDisposed)
     End Sub
 
     <Fact>
-    Public Sub J11_ErrorsAreShownAndLogged()
+    Public Sub ErrorsAreShownAndLogged()
         LogPath = NewDataDir()
         Dim errorFile As String = Path.Combine(LogPath, "Error_CeCreator.txt")
         Dim thrown As Exception = Nothing
@@ -245,7 +245,7 @@ Public Class JobTests
         Catch ex As Exception
             thrown = ex
         End Try
-        Assert.Equal({$"<{NameOf(J11_ErrorsAreShownAndLogged)}>"}, BoxesShownBy(Sub() GetError.D(thrown)).Select(Function(t) t.Split({vbCr, vbLf}, StringSplitOptions.None)(0)))
+        Assert.Equal({$"<{NameOf(ErrorsAreShownAndLogged)}>"}, BoxesShownBy(Sub() GetError.D(thrown)).Select(Function(t) t.Split({vbCr, vbLf}, StringSplitOptions.None)(0)))
         GetError.D(thrown, False)
         Dim logged As String() = Lines(errorFile)
         Assert.Equal("/// Debug for CeCreator ///", logged(0))
