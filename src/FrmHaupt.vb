@@ -378,15 +378,15 @@ Public Class FrmHaupt
 
     Private Sub Dgv1_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Dgv1.CellEndEdit
         Try
-            Dim this As DataGridViewCell = Dgv1.Rows(e.RowIndex).Cells(e.ColumnIndex)
+            Dim editedCell As DataGridViewCell = Dgv1.Rows(e.RowIndex).Cells(e.ColumnIndex)
             ' An empty entry is never checked, so clearing a cell is always accepted.
-            If Not String.IsNullOrEmpty(this.FormattedValue) Then
+            If Not String.IsNullOrEmpty(editedCell.FormattedValue) Then
                 ' Checked once the grid has left the cell, because HasDuplicates moves the current
                 ' cell, which the grid refuses while it is still changing it.
                 BeginInvoke(New MethodInvoker(Sub()
                                                   If HasDuplicates() Then
                                                       'isduplicate:
-                                                      this.Value = ""
+                                                      editedCell.Value = ""
                                                   End If
                                               End Sub))
             End If
@@ -402,12 +402,12 @@ Public Class FrmHaupt
     ''' </summary>
     Private Function HasDuplicates() As Boolean
         Try
-            Dim _list As New List(Of String)
+            Dim seenValues As New List(Of String)
             Dgv1.SuspendLayout()
-            For RowsCount As Integer = 0 To Dgv1.RowCount - 1
-                Dim dgvCell As DataGridViewCell = Dgv1.Rows(RowsCount).Cells(1)
+            For rowIndex As Integer = 0 To Dgv1.RowCount - 1
+                Dim dgvCell As DataGridViewCell = Dgv1.Rows(rowIndex).Cells(1)
                 If dgvCell.Value <> "" Then
-                    If _list.Contains(CStr(dgvCell.Value)) Then
+                    If seenValues.Contains(CStr(dgvCell.Value)) Then
                         'duplicate:
                         'set cursor in last field and create error:
                         Dgv1.ClearSelection()
@@ -419,9 +419,9 @@ Public Class FrmHaupt
                         MessageBox.Show(LangStrMsgBox(4), AppInfo, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Return True
                     End If
-                    _list.Add(CStr(dgvCell.Value))
+                    seenValues.Add(CStr(dgvCell.Value))
                 End If
-            Next RowsCount
+            Next rowIndex
             Dgv1.ResumeLayout()
         Catch ex As Exception
             GetError.D(ex, True, NameOf(HasDuplicates))
